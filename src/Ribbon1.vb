@@ -435,7 +435,7 @@ Public Class Ribbon1
                             reportString = ""
                         Else
                             ' Adding error value, so adding information to report string
-                            reportStringOld = reportStringOld & "Slide " & ppt.ActivePresentation.Slides(i).SlideIndex & " - " & aqpVersion & " (" & reportString & "):" & ppt.ActivePresentation.Slides(i).Tags.Value(tagIndex) & vbNewLine
+                            reportStringOld = reportStringOld & "Slide " & ppt.ActivePresentation.Slides(i).SlideIndex & " - " & aqpVersion & " (" & reportString & "): " & ppt.ActivePresentation.Slides(i).Tags.Value(tagIndex) & vbNewLine
                             reportString = ""
                         End If
                     Case "ENGAGE_INTERACTION_FILENAME" ' Handles Engage tags at slide level
