@@ -26,10 +26,9 @@ Public Module PowerPointHost
                 Dim box As New GroupBox With {.Text = ribbonGroup.Label, .Dock = DockStyle.Fill}
                 Dim row As New FlowLayoutPanel With {.Dock = DockStyle.Fill}
                 For Each item In ribbonGroup.Items
-                    Dim ribbonButton = item
                     Dim button As New Button With {.Text = item.Label, .Image = item.Image, .Size = New Size(90, 70),
                         .TextImageRelation = TextImageRelation.ImageAboveText}
-                    AddHandler button.Click, Sub() ribbonButton.PerformClick()
+                    AddHandler button.Click, Sub() item.PerformClick()
                     row.Controls.Add(button)
                 Next
                 box.Controls.Add(row)
