@@ -93,9 +93,10 @@ Namespace Global.Microsoft.Office.Interop.PowerPoint
 
         ''' <summary>Sets the value of the tag of that name, or adds the tag where there is none.</summary>
         Public Sub Add(ByVal name As String, ByVal value As String)
-            Dim index = names.IndexOf(name.ToUpperInvariant())
+            name = name.ToUpperInvariant()
+            Dim index = names.IndexOf(name)
             If index < 0 Then
-                names.Add(name.ToUpperInvariant())
+                names.Add(name)
                 values.Add(value)
             Else
                 values(index) = value
