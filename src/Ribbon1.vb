@@ -24,6 +24,10 @@ Public Class Ribbon1
     Const ForReading = 1
     Const ForWriting = 2
     Const ForAppending = 8
+    ''' <summary>
+    ''' The OpenTextFile format value that writes the file as Unicode.
+    ''' </summary>
+    Const TristateTrue = -1
 
     Private Sub Ribbon1_Load(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonUIEventArgs) Handles MyBase.Load
 
@@ -656,8 +660,8 @@ Public Class Ribbon1
         ' Create New FSO Text File
         fileSys = CreateObject("Scripting.FileSystemObject")
         ' With ForWriting and create set to True, the file is made if absent and an earlier report
-        ' of the same name is overwritten.
-        saveFile = fileSys.OpenTextFile(savePath, ForWriting, True)
+        ' of the same name is overwritten. Unicode keeps file names outside the system code page.
+        saveFile = fileSys.OpenTextFile(savePath, ForWriting, True, TristateTrue)
 
         ' Write out the text to the file and close it right away
         saveFile.Write(intResponse)

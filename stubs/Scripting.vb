@@ -4,13 +4,18 @@
 Namespace Global.Scripting
     Public Class FileSystemObject
         Private Const ForAppending = 8
+        Private Const TristateTrue = -1
 
-        ''' <summary>Opens a text file to write: iomode 2 writes anew, 8 appends; create makes a missing file.</summary>
-        Public Function OpenTextFile(ByVal fileName As String, ByVal iomode As Integer, ByVal create As Boolean) As TextStream
+        ''' <summary>
+        ''' Opens a text file to write: iomode 2 writes anew, 8 appends; create makes a missing file;
+        ''' format -1 writes Unicode, else the system's default code page.
+        ''' </summary>
+        Public Function OpenTextFile(ByVal fileName As String, ByVal iomode As Integer, ByVal create As Boolean, Optional ByVal format As Integer = 0) As TextStream
             If Not create AndAlso Not System.IO.File.Exists(fileName) Then
                 Throw New System.IO.FileNotFoundException("File not found", fileName)
             End If
-            Return New TextStream(New System.IO.StreamWriter(fileName, iomode = ForAppending))
+            Dim encoding = If(format = TristateTrue, System.Text.Encoding.Unicode, System.Text.Encoding.Default)
+            Return New TextStream(New System.IO.StreamWriter(fileName, iomode = ForAppending, encoding))
         End Function
     End Class
 
