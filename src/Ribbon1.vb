@@ -1,5 +1,5 @@
 Imports office = Microsoft.Office.Core
-Imports Word = Microsoft.Office.Interop.PowerPoint
+Imports PowerPoint = Microsoft.Office.Interop.PowerPoint
 Imports System.Windows.Forms
 
 ''' <summary>
