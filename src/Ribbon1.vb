@@ -83,7 +83,7 @@ Public Class Ribbon1
         ppt = Globals.ThisAddIn.Application
 
         ' Set report string
-        Dim reportStringOld As String = "" ' Collects the report lines for every linked project file
+        Dim reportText As String = "" ' Collects the report lines for every linked project file
 
         Dim aqpValue(1000) As String ' Holds AQP Value if search returns true for AQP Version
         Dim tabCount As Integer
@@ -226,11 +226,11 @@ Public Class Ribbon1
                                     ' Generating report based on entry and file path and action specified
                                     If reportString = "" Then
                                         ' Adding no error value, so leaving off report string
-                                        reportStringOld = reportStringOld & aqpVersion & " - " & engageType & ": " & ppt.ActivePresentation.Tags.Value(loopEngageTitle) & vbNewLine
+                                        reportText = reportText & aqpVersion & " - " & engageType & ": " & ppt.ActivePresentation.Tags.Value(loopEngageTitle) & vbNewLine
                                         reportString = ""
                                     Else
                                         ' Adding error value, so adding information to report string
-                                        reportStringOld = reportStringOld & aqpVersion & " - " & engageType & " (" & reportString & "): " & ppt.ActivePresentation.Tags.Value(loopEngageTitle) & vbNewLine
+                                        reportText = reportText & aqpVersion & " - " & engageType & " (" & reportString & "): " & ppt.ActivePresentation.Tags.Value(loopEngageTitle) & vbNewLine
                                         ' This must be cleared, because an empty reportString is
                                         ' how the next link is judged valid. A leftover status
                                         ' would mark it broken.
@@ -353,11 +353,11 @@ Public Class Ribbon1
                         ' Generating report based on entry and file path and action specified
                         If reportString = "" Then
                             ' Adding no error value, so leaving off report string
-                            reportStringOld = reportStringOld & "Slide " & ppt.ActivePresentation.Slides(i).SlideIndex & " - " & aqpVersion & ": " & ppt.ActivePresentation.Slides(i).Tags.Value(tagIndex) & vbNewLine
+                            reportText = reportText & "Slide " & ppt.ActivePresentation.Slides(i).SlideIndex & " - " & aqpVersion & ": " & ppt.ActivePresentation.Slides(i).Tags.Value(tagIndex) & vbNewLine
                             reportString = ""
                         Else
                             ' Adding error value, so adding information to report string
-                            reportStringOld = reportStringOld & "Slide " & ppt.ActivePresentation.Slides(i).SlideIndex & " - " & aqpVersion & " (" & reportString & "): " & ppt.ActivePresentation.Slides(i).Tags.Value(tagIndex) & vbNewLine
+                            reportText = reportText & "Slide " & ppt.ActivePresentation.Slides(i).SlideIndex & " - " & aqpVersion & " (" & reportString & "): " & ppt.ActivePresentation.Slides(i).Tags.Value(tagIndex) & vbNewLine
                             reportString = ""
                         End If
 
@@ -435,11 +435,11 @@ Public Class Ribbon1
                         ' Generating report based on entry and file path and action specified
                         If reportString = "" Then
                             ' Adding no error value, so leaving off report string
-                            reportStringOld = reportStringOld & "Slide " & ppt.ActivePresentation.Slides(i).SlideIndex & " - " & aqpVersion & ": " & ppt.ActivePresentation.Slides(i).Tags.Value(tagIndex) & vbNewLine
+                            reportText = reportText & "Slide " & ppt.ActivePresentation.Slides(i).SlideIndex & " - " & aqpVersion & ": " & ppt.ActivePresentation.Slides(i).Tags.Value(tagIndex) & vbNewLine
                             reportString = ""
                         Else
                             ' Adding error value, so adding information to report string
-                            reportStringOld = reportStringOld & "Slide " & ppt.ActivePresentation.Slides(i).SlideIndex & " - " & aqpVersion & " (" & reportString & "): " & ppt.ActivePresentation.Slides(i).Tags.Value(tagIndex) & vbNewLine
+                            reportText = reportText & "Slide " & ppt.ActivePresentation.Slides(i).SlideIndex & " - " & aqpVersion & " (" & reportString & "): " & ppt.ActivePresentation.Slides(i).Tags.Value(tagIndex) & vbNewLine
                             reportString = ""
                         End If
                     Case "ENGAGE_INTERACTION_FILENAME" ' Handles Engage tags at slide level
@@ -516,11 +516,11 @@ Public Class Ribbon1
                         ' Generating report based on entry and file path and action specified
                         If reportString = "" Then
                             ' Adding no error value, so leaving off report string
-                            reportStringOld = reportStringOld & "Slide " & ppt.ActivePresentation.Slides(i).SlideIndex & " - " & aqpVersion & ": " & ppt.ActivePresentation.Slides(i).Tags.Value(tagIndex) & vbNewLine
+                            reportText = reportText & "Slide " & ppt.ActivePresentation.Slides(i).SlideIndex & " - " & aqpVersion & ": " & ppt.ActivePresentation.Slides(i).Tags.Value(tagIndex) & vbNewLine
                             reportString = ""
                         Else
                             ' Adding error value, so adding information to report string
-                            reportStringOld = reportStringOld & "Slide " & ppt.ActivePresentation.Slides(i).SlideIndex & " - " & aqpVersion & " (" & reportString & "): " & ppt.ActivePresentation.Slides(i).Tags.Value(tagIndex) & vbNewLine
+                            reportText = reportText & "Slide " & ppt.ActivePresentation.Slides(i).SlideIndex & " - " & aqpVersion & " (" & reportString & "): " & ppt.ActivePresentation.Slides(i).Tags.Value(tagIndex) & vbNewLine
                             reportString = ""
                         End If
                     Case Else
@@ -530,12 +530,12 @@ Public Class Ribbon1
         Next
 
         ' Check to see if there was any tag data to be report on
-        If reportStringOld = "" Then
+        If reportText = "" Then
             ' If no quizzes where found means no eng data was detected at the slide level (Quizmaker, Quiz(v2), Engage)
-            reportStringOld = "There is no Articulate related data for this file!"
+            reportText = "There is no Articulate related data for this file!"
 
             ' Check if no report has happened because there was no Articulate information detected
-            MsgBox(reportStringOld, MsgBoxStyle.OkOnly, "Project Beacon Message")
+            MsgBox(reportText, MsgBoxStyle.OkOnly, "Project Beacon Message")
             ' When nothing was found, this stops all further messages and the report file for
             ' every action, so an empty report is never saved.
             noReport = True
@@ -551,7 +551,7 @@ Public Class Ribbon1
                 Case 0 ' No unlinked project files
                     Select Case action
                         Case 0
-                            save_report(reportStringOld)
+                            save_report(reportText)
                         Case 1
                             answer = MsgBox("All Articulate Engage interactions and Quizmaker quizzes contain valid links!", MsgBoxStyle.OkOnly)
                         Case 2
@@ -560,7 +560,7 @@ Public Class Ribbon1
                 Case 1 ' Handle Messaging for one project
                     Select Case action
                         Case 0
-                            save_report(reportStringOld)
+                            save_report(reportText)
                         Case 1
                             answer = MsgBox("There is " & engageNotLinked & " Engage or Quizmaker project file not linked to this project!" & vbNewLine & vbNewLine & "Would you like to attempt to auto link this file now?", MsgBoxStyle.YesNo + MsgBoxStyle.Exclamation, "Auto Link Confirm")
                             If answer = vbYes Then
@@ -580,7 +580,7 @@ Public Class Ribbon1
                 Case Else 'HANDLE MULTI LINKS DETECTED
                     Select Case action
                         Case 0
-                            save_report(reportStringOld)
+                            save_report(reportText)
                         Case 1
                             answer = MsgBox("There are " & engageNotLinked & " Engage and/or Quizmaker project files not linked to this project!" & vbNewLine & vbNewLine & "Would you like to attempt to auto link these files now?", MsgBoxStyle.YesNo + MsgBoxStyle.Exclamation, "Auto Link Confirm")
                             If answer = vbYes Then
@@ -630,11 +630,11 @@ Public Class Ribbon1
     End Function
 
     ''' <summary>
-    ''' Writes the report text passed in intResponse beside the presentation, then offers to open
+    ''' Writes the report text passed in reportText beside the presentation, then offers to open
     ''' it. The paths are also kept in the class fields projectPath, projectName, reportName and
     ''' savePath.
     ''' </summary>
-    Function save_report(ByVal intResponse As String)
+    Function save_report(ByVal reportText As String)
 
         ' Declare objects for FSO
         Dim fileSys As Object
@@ -664,7 +664,7 @@ Public Class Ribbon1
         saveFile = fileSys.OpenTextFile(savePath, ForWriting, True, TristateTrue)
 
         ' Write out the text to the file and close it right away
-        saveFile.Write(intResponse)
+        saveFile.Write(reportText)
         saveFile.Close()
 
         ' Display to user via prompt where the file has been saved and ask them if they want to open it.
