@@ -73,7 +73,7 @@ Public Class Ribbon1
         Dim noReport As Boolean = False
         Dim engageNotLinked As Integer = 0
         Dim quizNotLinked As Integer = 0
-        Dim aqpVersion As String = ""
+        Dim linkLabel As String = ""
         Dim pptpath As String = ""
 
         ' Setting the PowerPoint Application Object
@@ -130,7 +130,7 @@ Public Class Ribbon1
                                 ' The suffix comes from the outer loop, so only tags numbered 1 to
                                 ' the count are read. Higher numbers are ignored.
                                 Case "ENGAGE_INTERACTION_FILENAME_" & engageTitle
-                                    aqpVersion = "Tab"
+                                    linkLabel = "Tab"
                                     ' Setting Counters to Defaults
                                     index = 0
 
@@ -226,11 +226,11 @@ Public Class Ribbon1
                                     ' Generating report based on entry and file path and action specified
                                     If reportString = "" Then
                                         ' Adding no error value, so leaving off report string
-                                        reportText = reportText & aqpVersion & " - " & engageType & ": " & ppt.ActivePresentation.Tags.Value(loopEngageTitle) & vbNewLine
+                                        reportText = reportText & linkLabel & " - " & engageType & ": " & ppt.ActivePresentation.Tags.Value(loopEngageTitle) & vbNewLine
                                         reportString = ""
                                     Else
                                         ' Adding error value, so adding information to report string
-                                        reportText = reportText & aqpVersion & " - " & engageType & " (" & reportString & "): " & ppt.ActivePresentation.Tags.Value(loopEngageTitle) & vbNewLine
+                                        reportText = reportText & linkLabel & " - " & engageType & " (" & reportString & "): " & ppt.ActivePresentation.Tags.Value(loopEngageTitle) & vbNewLine
                                         ' This must be cleared, because an empty reportString is
                                         ' how the next link is judged valid. A leftover status
                                         ' would mark it broken.
@@ -281,7 +281,7 @@ Public Class Ribbon1
                     ' branch. Only the tag name written back and the report label differ.
                     Case "QUIZMAKER_QUIZ_FILENAME" ' Handles Quizmaker(v1)
                         ' Update report string to add file type at slide level
-                        aqpVersion = "Quiz"
+                        linkLabel = "Quiz"
 
                         ' Count total quizs found
                         quizCount = 1
@@ -353,17 +353,17 @@ Public Class Ribbon1
                         ' Generating report based on entry and file path and action specified
                         If reportString = "" Then
                             ' Adding no error value, so leaving off report string
-                            reportText = reportText & "Slide " & ppt.ActivePresentation.Slides(i).SlideIndex & " - " & aqpVersion & ": " & ppt.ActivePresentation.Slides(i).Tags.Value(tagIndex) & vbNewLine
+                            reportText = reportText & "Slide " & ppt.ActivePresentation.Slides(i).SlideIndex & " - " & linkLabel & ": " & ppt.ActivePresentation.Slides(i).Tags.Value(tagIndex) & vbNewLine
                             reportString = ""
                         Else
                             ' Adding error value, so adding information to report string
-                            reportText = reportText & "Slide " & ppt.ActivePresentation.Slides(i).SlideIndex & " - " & aqpVersion & " (" & reportString & "): " & ppt.ActivePresentation.Slides(i).Tags.Value(tagIndex) & vbNewLine
+                            reportText = reportText & "Slide " & ppt.ActivePresentation.Slides(i).SlideIndex & " - " & linkLabel & " (" & reportString & "): " & ppt.ActivePresentation.Slides(i).Tags.Value(tagIndex) & vbNewLine
                             reportString = ""
                         End If
 
                     Case "AQP_URL" ' Handles Quizmaker(v2)
                         ' Update report string to add file type at slide level
-                        aqpVersion = "Quiz(v2)"
+                        linkLabel = "Quiz(v2)"
 
                         ' Count total quizs found
                         quizCount = 1
@@ -435,16 +435,16 @@ Public Class Ribbon1
                         ' Generating report based on entry and file path and action specified
                         If reportString = "" Then
                             ' Adding no error value, so leaving off report string
-                            reportText = reportText & "Slide " & ppt.ActivePresentation.Slides(i).SlideIndex & " - " & aqpVersion & ": " & ppt.ActivePresentation.Slides(i).Tags.Value(tagIndex) & vbNewLine
+                            reportText = reportText & "Slide " & ppt.ActivePresentation.Slides(i).SlideIndex & " - " & linkLabel & ": " & ppt.ActivePresentation.Slides(i).Tags.Value(tagIndex) & vbNewLine
                             reportString = ""
                         Else
                             ' Adding error value, so adding information to report string
-                            reportText = reportText & "Slide " & ppt.ActivePresentation.Slides(i).SlideIndex & " - " & aqpVersion & " (" & reportString & "): " & ppt.ActivePresentation.Slides(i).Tags.Value(tagIndex) & vbNewLine
+                            reportText = reportText & "Slide " & ppt.ActivePresentation.Slides(i).SlideIndex & " - " & linkLabel & " (" & reportString & "): " & ppt.ActivePresentation.Slides(i).Tags.Value(tagIndex) & vbNewLine
                             reportString = ""
                         End If
                     Case "ENGAGE_INTERACTION_FILENAME" ' Handles Engage tags at slide level
                         ' Update report string to add file type at slide level
-                        aqpVersion = "Engage"
+                        linkLabel = "Engage"
 
                         ' Count total quizs found
                         quizCount = 2
@@ -516,11 +516,11 @@ Public Class Ribbon1
                         ' Generating report based on entry and file path and action specified
                         If reportString = "" Then
                             ' Adding no error value, so leaving off report string
-                            reportText = reportText & "Slide " & ppt.ActivePresentation.Slides(i).SlideIndex & " - " & aqpVersion & ": " & ppt.ActivePresentation.Slides(i).Tags.Value(tagIndex) & vbNewLine
+                            reportText = reportText & "Slide " & ppt.ActivePresentation.Slides(i).SlideIndex & " - " & linkLabel & ": " & ppt.ActivePresentation.Slides(i).Tags.Value(tagIndex) & vbNewLine
                             reportString = ""
                         Else
                             ' Adding error value, so adding information to report string
-                            reportText = reportText & "Slide " & ppt.ActivePresentation.Slides(i).SlideIndex & " - " & aqpVersion & " (" & reportString & "): " & ppt.ActivePresentation.Slides(i).Tags.Value(tagIndex) & vbNewLine
+                            reportText = reportText & "Slide " & ppt.ActivePresentation.Slides(i).SlideIndex & " - " & linkLabel & " (" & reportString & "): " & ppt.ActivePresentation.Slides(i).Tags.Value(tagIndex) & vbNewLine
                             reportString = ""
                         End If
                     Case Else
