@@ -58,7 +58,7 @@ Public Class Ribbon1
         Dim tagName As String = "" ' Used to set to and read tag by giving tag name
         Dim engageTitle As Integer = 0
         Dim engageValue As String = ""
-        Dim engageFile As String = ""
+        Dim engageExtension As String = ""
         Dim engagePath As String = ""
         Dim engageType As String = "" ' Holds the type of project file an Engage tab links to
         Dim engageCount As Integer = 0 ' Holds what Dialog # of total dialogs inside an Engage project
@@ -138,11 +138,11 @@ Public Class Ribbon1
                                     engageValue = ppt.ActivePresentation.Tags.Value(loopEngageTitle)
                                     ' If string is shorter than 4 we will get errors when doing other Select Case
                                     ' statements
-                                    engageFile = Mid(engageValue, engageValue.Length - 3, engageValue.Length) ' Extract last 4 characters
+                                    engageExtension = Mid(engageValue, engageValue.Length - 3, engageValue.Length) ' Extract last 4 characters
 
                                     ' The match is on the exact four characters. Any other ending
                                     ' leaves engageType as it was.
-                                    Select Case engageFile
+                                    Select Case engageExtension
                                         Case "intr"
                                             engageType = "Engage"
                                         Case "quiz"
