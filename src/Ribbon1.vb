@@ -56,14 +56,14 @@ Public Class Ribbon1
         Dim tagCount As Integer ' Used to hold collection of tags
         Dim tagIndex As Integer ' Used as an index for looping through tag collection
         Dim tagName As String = "" ' Used to set to and read tag by giving tag name
-        Dim engageTitle As Integer = 0
+        Dim engageTabNumber As Integer = 0
         Dim engageValue As String = ""
         Dim engageExtension As String = ""
         Dim engagePath As String = ""
         Dim engageType As String = "" ' Holds the type of project file an Engage tab links to
         Dim engageCount As Integer = 0 ' Holds what Dialog # of total dialogs inside an Engage project
         Dim reportString As String = "" ' Holds the value of what should be our report string to write out
-        Dim loopEngageTitle As Integer
+        Dim engageTagIndex As Integer
         Dim projectExists As Boolean = False
         Dim quizCount As Integer = 0
         ' Variables used for finding section of string
@@ -117,25 +117,25 @@ Public Class Ribbon1
                     engageCount = ppt.ActivePresentation.Tags.Value(tagIndex)
 
                     ' Setup loop to find each engage tab as "Engage interaction #" 
-                    For engageTitle = 1 To engageCount
+                    For engageTabNumber = 1 To engageCount
 
-                        ' Setup sub loop to check each tag to match the engageTitle 
-                        For loopEngageTitle = 1 To tabCount
+                        ' Setup sub loop to check each tag to match the engageTabNumber 
+                        For engageTagIndex = 1 To tabCount
 
-                            ' Set the value of the tagName to the value of loopEngageTitle's current index   
-                            tagName = ppt.ActivePresentation.Tags.Name(loopEngageTitle)
+                            ' Set the value of the tagName to the value of engageTagIndex's current index   
+                            tagName = ppt.ActivePresentation.Tags.Name(engageTagIndex)
 
                             ' Find out if the current tag matches our Engage file
                             Select Case tagName
                                 ' The suffix comes from the outer loop, so only tags numbered 1 to
                                 ' the count are read. Higher numbers are ignored.
-                                Case "ENGAGE_INTERACTION_FILENAME_" & engageTitle
+                                Case "ENGAGE_INTERACTION_FILENAME_" & engageTabNumber
                                     linkLabel = "Tab"
                                     ' Setting Counters to Defaults
                                     index = 0
 
                                     ' Setting value to variables based on result of match
-                                    engageValue = ppt.ActivePresentation.Tags.Value(loopEngageTitle)
+                                    engageValue = ppt.ActivePresentation.Tags.Value(engageTagIndex)
                                     ' If string is shorter than 4 we will get errors when doing other Select Case
                                     ' statements
                                     engageExtension = Mid(engageValue, engageValue.Length - 3, engageValue.Length) ' Extract last 4 characters
@@ -179,7 +179,7 @@ Public Class Ribbon1
                                             If action = 2 Then
                                                 ' Updating the tag value using pathDefault because the 
                                                 ' tag has not been linked before
-                                                ppt.ActivePresentation.Tags.Add("ENGAGE_INTERACTION_FILENAME_" & engageTitle, engagePath)
+                                                ppt.ActivePresentation.Tags.Add("ENGAGE_INTERACTION_FILENAME_" & engageTabNumber, engagePath)
                                             End If
                                         Else
                                             ' A missing file beside the presentation is never
@@ -206,7 +206,7 @@ Public Class Ribbon1
                                             If autoUpdate = True Then
                                                 ' Send message that the Engage value needs to be updates
                                                 If action = 2 Then
-                                                    ppt.ActivePresentation.Tags.Add("ENGAGE_INTERACTION_FILENAME_" & engageTitle, engagePath)
+                                                    ppt.ActivePresentation.Tags.Add("ENGAGE_INTERACTION_FILENAME_" & engageTabNumber, engagePath)
                                                 End If
                                             Else
                                                 engageNotLinked = engageNotLinked + 1
@@ -226,11 +226,11 @@ Public Class Ribbon1
                                     ' Generating report based on entry and file path and action specified
                                     If reportString = "" Then
                                         ' Adding no error value, so leaving off report string
-                                        reportText = reportText & linkLabel & " - " & engageType & ": " & ppt.ActivePresentation.Tags.Value(loopEngageTitle) & vbNewLine
+                                        reportText = reportText & linkLabel & " - " & engageType & ": " & ppt.ActivePresentation.Tags.Value(engageTagIndex) & vbNewLine
                                         reportString = ""
                                     Else
                                         ' Adding error value, so adding information to report string
-                                        reportText = reportText & linkLabel & " - " & engageType & " (" & reportString & "): " & ppt.ActivePresentation.Tags.Value(loopEngageTitle) & vbNewLine
+                                        reportText = reportText & linkLabel & " - " & engageType & " (" & reportString & "): " & ppt.ActivePresentation.Tags.Value(engageTagIndex) & vbNewLine
                                         ' This must be cleared, because an empty reportString is
                                         ' how the next link is judged valid. A leftover status
                                         ' would mark it broken.
@@ -240,7 +240,7 @@ Public Class Ribbon1
                                 Case Else
                                     ' Do nothing
                             End Select ' loop for setting engage value
-                        Next loopEngageTitle
+                        Next engageTagIndex
 
                         ' Mark that Engage tabs were found at the presentation level
                         engagePresent = True
