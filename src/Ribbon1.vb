@@ -86,7 +86,7 @@ Public Class Ribbon1
         Dim reportText As String = "" ' Collects the report lines for every linked project file
 
         Dim aqpValue(1000) As String ' Holds AQP Value if search returns true for AQP Version
-        Dim tabCount As Integer
+        Dim presentationTagCount As Integer
 
         ' Core Macro Logic
         ' Order of search will be 1) Engage tags on presentation level, 2) Quizmaker(v2) question tags, 3) Slide level
@@ -98,11 +98,11 @@ Public Class Ribbon1
         ' Set Path for PowerPoint Presentation
         pptpath = ppt.ActivePresentation.Path
 
-        ' Let's check how many total tabs there are
-        tabCount = ppt.ActivePresentation.Tags.Count
+        ' Let's check how many total tags there are
+        presentationTagCount = ppt.ActivePresentation.Tags.Count
 
         ' Setup Loop to check every tag in the tab
-        For tagIndex = 1 To tabCount
+        For tagIndex = 1 To presentationTagCount
 
             ' Set tagName variable to store tag name for each iteration of loop
             tagName = ppt.ActivePresentation.Tags.Name(tagIndex)
@@ -120,7 +120,7 @@ Public Class Ribbon1
                     For engageTabNumber = 1 To engageCount
 
                         ' Setup sub loop to check each tag to match the engageTabNumber 
-                        For engageTagIndex = 1 To tabCount
+                        For engageTagIndex = 1 To presentationTagCount
 
                             ' Set the value of the tagName to the value of engageTagIndex's current index   
                             tagName = ppt.ActivePresentation.Tags.Name(engageTagIndex)
